@@ -27,7 +27,7 @@ Public Class frmMain
 
     ''' <summary>
     ''' Every line is flattened into one list in reading order, so row breaks are ignored. Only the
-    ''' total count must be a perfect square. On failure C is zeroed, not released.
+    ''' total count must be a perfect square. On failure C is released.
     ''' </summary>
     Private Sub GatherData()
         Dim New_C() As Double
@@ -64,7 +64,7 @@ Public Class frmMain
                         start_char = end_char
                     End If
                 Next
-                prbCal.Value = start_Index * 100 \ (txtDeterminant.Lines.Length - 1)
+                prbCal.Value = (start_Index + 1) * 100 \ txtDeterminant.Lines.Length
                 gbResult.Text = String.Format("结果(数据采集中...{0})", Format(prbCal.Value / prbCal.Maximum, "Percent"))
                 Application.DoEvents()
             Next
@@ -86,7 +86,7 @@ Public Class frmMain
             End If
         Catch ex As Exception
             PushErr(ex, "GatherData")
-            If Not C Is Nothing Then Array.Clear(C, 0, C.Length)
+            C = Nothing
             btnCal.Enabled = False
         End Try
     End Sub
@@ -114,9 +114,8 @@ Public Class frmMain
             Next i
             str = str & "-----------------" & ControlChars.CrLf
             ' This tests the input C, not the reduced matrix. Integer entries give an integer
-            ' determinant, so rounding removes floating noise. Results outside Int32 range throw
-            ' OverflowException, and txtResult is then left unwritten.
-            If IsDetInteger(C) Then result = Convert.ToInt32(result)
+            ' determinant, so rounding removes floating noise.
+            If IsDetInteger(C) Then result = Math.Round(result)
             str = str & "行列式的值为:" & result
             txtResult.Text = str
             txtResult.Select(txtResult.Text.Length, 1) '将光标定位到文本框底部  
