@@ -15,6 +15,10 @@ Public Module Window
         Return f.Controls.Find(name, True)(0)
     End Function
 
+    Public Sub Click(ByVal f As Form, ByVal name As String)
+        CType(Ctl(f, name), Button).PerformClick()
+    End Sub
+
     Public Function ProgressBar(ByVal f As Form) As ToolStripProgressBar
         Return CType(CType(Ctl(f, "StatusStrip1"), StatusStrip).Items("prbCal"), ToolStripProgressBar)
     End Function
@@ -57,7 +61,7 @@ Public Module Window
     Public Function Compute(ByVal ParamArray lines() As String) As String
         Using f = Started()
             Ctl(f, "txtDeterminant").Text = String.Join(ControlChars.CrLf, lines)
-            Assert.Empty(Answering(Sub() CType(Ctl(f, "btnCal"), Button).PerformClick()))
+            Assert.Empty(Answering(Sub() Click(f, "btnCal")))
             Return Ctl(f, "txtResult").Text
         End Using
     End Function

@@ -32,7 +32,7 @@ Public Class frmMainTests
                                                            bars.Add(ProgressBar(f).Value)
                                                        End Sub
             Ctl(f, "txtDeterminant").Text = "1 2" & ControlChars.CrLf & "3 4"
-            Assert.Empty(Answering(Sub() CType(Ctl(f, "btnCal"), Button).PerformClick()))
+            Assert.Empty(Answering(Sub() Click(f, "btnCal")))
             Assert.Equal("原行列式化为上三角行列式得：" & ControlChars.CrLf & "-----------------" & ControlChars.CrLf &
                          "1 2 " & ControlChars.CrLf & "0 -2 " & ControlChars.CrLf & "-----------------" & ControlChars.CrLf &
                          "行列式的值为:-2", Ctl(f, "txtResult").Text)
@@ -72,12 +72,11 @@ Public Class frmMainTests
     <InlineData("-", "原因: ")>
     Public Sub InputThatIsNoDeterminantIsRejected(ByVal input As String, ByVal reason As String)
         Using f = Started()
-            Dim calc = CType(Ctl(f, "btnCal"), Button)
             Ctl(f, "txtDeterminant").Text = "1 2" & ControlChars.CrLf & "3 4"
-            Answering(Sub() calc.PerformClick())
+            Answering(Sub() Click(f, "btnCal"))
             Dim shown = Ctl(f, "txtResult").Text
             Ctl(f, "txtDeterminant").Text = input
-            Dim texts = Answering(Sub() calc.PerformClick())
+            Dim texts = Answering(Sub() Click(f, "btnCal"))
             Assert.Single(texts)
             Assert.StartsWith("非常抱歉,程序出错了!", texts(0))
             Assert.Contains("模块: GatherData", texts(0))
@@ -107,7 +106,7 @@ Public Class frmMainTests
                                                            Send(txt, &H100, Keys.A)
                                                        End Sub
             txt.Text = "1 2" & ControlChars.CrLf & "3 4"
-            Dim texts = Answering(Sub() CType(Ctl(f, "btnCal"), Button).PerformClick())
+            Dim texts = Answering(Sub() Click(f, "btnCal"))
             Assert.Equal({True, False, False}, locked)
             Assert.Equal({"文本已锁定,不可编辑!'"}, texts)
             Assert.False(txt.ReadOnly)
@@ -119,8 +118,8 @@ Public Class frmMainTests
     Public Sub ClearEmptiesInputAndResult()
         Using f = Started()
             Ctl(f, "txtDeterminant").Text = "5"
-            Answering(Sub() CType(Ctl(f, "btnCal"), Button).PerformClick())
-            CType(Ctl(f, "btnClear"), Button).PerformClick()
+            Answering(Sub() Click(f, "btnCal"))
+            Click(f, "btnClear")
             Assert.Equal("", Ctl(f, "txtDeterminant").Text)
             Assert.Equal("", Ctl(f, "txtResult").Text)
             Assert.False(Ctl(f, "btnCal").Enabled)
@@ -133,7 +132,7 @@ Public Class frmMainTests
             Dim txt = CType(Ctl(f, "txtDeterminant"), TextBox)
             txt.Font = New Drawing.Font(txt.Font.FontFamily, 20)
             Dim opened As String = Nothing
-            Answering(Sub() CType(Ctl(f, "btnFont"), Button).PerformClick(),
+            Answering(Sub() Click(f, "btnFont"),
                       Sub(dlg)
                           Dim sizes = dlg.Controls.OfType(Of ListBox).First(Function(l) l.Items.Contains("12"))
                           opened = sizes.Text
@@ -148,7 +147,7 @@ Public Class frmMainTests
     <Fact>
     Public Sub HelpTellsTheTwoSteps()
         Using f = Started()
-            Dim texts = Answering(Sub() CType(Ctl(f, "btnHelp"), Button).PerformClick())
+            Dim texts = Answering(Sub() Click(f, "btnHelp"))
             Assert.Contains("第一步", texts.Single())
             Assert.Contains("第二步", texts.Single())
         End Using
@@ -161,7 +160,7 @@ Public Class frmMainTests
         Dim tmr As New Timer With {.Interval = 100}
         AddHandler tmr.Tick, Sub()
                                  ticks += 1
-                                 If ticks = 1 Then CType(Ctl(f, "btnExit"), Button).PerformClick() Else f.Close()
+                                 If ticks = 1 Then Click(f, "btnExit") Else f.Close()
                              End Sub
         tmr.Start()
         Application.Run(f)
