@@ -128,14 +128,14 @@ Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' Text forms are compared, so 2.5 gives "2.5" against "2". Entries outside Int32 range throw.
+    ''' Text forms are compared, so 2.5 gives "2.5" against "2".
     ''' </summary>
     Public Function IsDetInteger(ByVal testDet(,) As Double) As Boolean
         Dim i As Int32
         Dim j As Int32
         For i = 0 To testDet.GetLength(0) - 1
             For j = 0 To testDet.GetLength(1) - 1
-                If testDet(i, j).ToString <> Convert.ToInt32(testDet(i, j)).ToString Then
+                If testDet(i, j).ToString <> Math.Round(testDet(i, j)).ToString Then
                     Return False
                 End If
             Next

@@ -65,6 +65,7 @@ Public Class frmMainTests
     <Fact>
     Public Sub IntegerValueBeyondInt32IsShown()
         Assert.EndsWith("行列式的值为:10000000000", Compute("100 0 0 0 0", "0 100 0 0 0", "0 0 100 0 0", "0 0 0 100 0", "0 0 0 0 100"))
+        Assert.EndsWith("行列式的值为:3000000000", Compute("3000000000 0", "0 1"))
     End Sub
 
     <Theory>
