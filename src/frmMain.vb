@@ -167,7 +167,6 @@ Public Class frmMain
         Dim j As Int32
         Dim Cell As Double
         Dim Cell2 As Double
-        Dim m As Double
         Dim k As Int32
         newC = DetSort(comeC)
         ' Input that is already triangular is returned after sorting only.
@@ -188,8 +187,7 @@ Public Class frmMain
                         Continue For
                     End If
 
-                    m = Cell / Cell2
-                    'Cell2行 * m - Cell行
+                    'Cell2行 * Cell / Cell2 - Cell行
                     For k = i - 1 To newC.GetLength(1) - 1
                         If k = i - 1 Then
                             ' This is set to exactly 0 so the leading-zero count stays exact.
@@ -266,7 +264,7 @@ Public Class frmMain
         For i = 0 To index.Length - 1
             For j = i + 1 To index.Length - 1
                 If index(j) < index(i) Then
-                    get逆序数 = get逆序数 + Convert.ToUInt32(1)
+                    get逆序数 = get逆序数 + 1
                 End If
             Next
         Next
