@@ -39,8 +39,8 @@ Public Class frmMain
         Dim start_char As Int32
         Dim end_char As Int32
         Dim strTmp As String
-        Dim JJ As Int32
-        JJ = 0
+        Dim valueCount As Int32
+        valueCount = 0
         Try
             For start_Index = 0 To txtDeterminant.Lines.Length - 1
                 end_char = 1
@@ -55,11 +55,11 @@ Public Class frmMain
                         ' For example, " 2  -1 " yields 2 and -1.
                         If end_char - start_char = 0 Or (end_char - start_char = 1) Then
                         Else
-                            ReDim Preserve New_C(JJ)
+                            ReDim Preserve New_C(valueCount)
                             ' This parses with the current culture. Text such as "-" or "1.2.3"
                             ' throws, and the Catch below reports it.
-                            New_C(JJ) = Convert.ToDouble(Mid(strTmp, start_char + 1, end_char - start_char - 1))
-                            JJ = JJ + 1
+                            New_C(valueCount) = Convert.ToDouble(Mid(strTmp, start_char + 1, end_char - start_char - 1))
+                            valueCount = valueCount + 1
                         End If
                         start_char = end_char
                     End If
@@ -96,21 +96,21 @@ Public Class frmMain
     ''' </summary>
     Private Function NewDetCal(ByVal M(,) As Double) As Double
         Dim result As Double
-        Dim Det2(,) As Double
+        Dim triDet(,) As Double
         Dim str As String
         Dim i As Int32
         Dim j As Int32
 
-        Det2 = ChangeC(M)
+        triDet = ChangeC(M)
         Try
             result = 1
             str = "原行列式化为上三角行列式得：" & ControlChars.CrLf & "-----------------" & ControlChars.CrLf
-            For i = 0 To Det2.GetLength(0) - 1
-                For j = 0 To Det2.GetLength(1) - 1
-                    str = str & Det2(i, j) & " "
+            For i = 0 To triDet.GetLength(0) - 1
+                For j = 0 To triDet.GetLength(1) - 1
+                    str = str & triDet(i, j) & " "
                 Next j
                 str = str & ControlChars.CrLf
-                result = result * Det2(i, i)
+                result = result * triDet(i, i)
             Next i
             str = str & "-----------------" & ControlChars.CrLf
             ' This tests the input C, not the reduced matrix. Integer entries give an integer
@@ -149,7 +149,7 @@ Public Class frmMain
     Private Function IsTriDet(ByVal testDet(,) As Double) As Boolean
         Dim i As Int32
         For i = 0 To testDet.GetLength(0) - 1
-            If getZeroCount(RankDoubleToSingle(testDet, i)) < i Then
+            If getZeroCount(getRow(testDet, i)) < i Then
                 Return False
             End If
         Next
@@ -178,7 +178,7 @@ Public Class frmMain
             For j = i To newC.GetLength(0) - 1 '从i行向下，只要遇到不符合条件的行，就进行处理
                 '条件(需要转化的行: 前i-1位应是0,末尾有0)
                 '遇到要转化的行:a
-                If getZeroCount(RankDoubleToSingle(newC, j)) < j Then
+                If getZeroCount(getRow(newC, j)) < j Then
                     Cell = newC(j, i - 1) 'a
                     Cell2 = newC(i - 1, i - 1) 'x
                     ' A 0 entry needs no elimination, and a 0 pivot cannot be divided by, so the
@@ -221,7 +221,7 @@ Public Class frmMain
         Dim j As Int32
         Dim temp As Int32
         For i = 0 To toSortDet.GetLength(0) - 1
-            ZeroCount(i) = getZeroCount(RankDoubleToSingle(toSortDet, i))
+            ZeroCount(i) = getZeroCount(getRow(toSortDet, i))
             sortIndex(i) = i
         Next
         For Each temp In ZeroCount
@@ -277,7 +277,7 @@ Public Class frmMain
         B = t
     End Sub
 
-    Private Function RankDoubleToSingle(ByVal comeC(,) As Double, ByVal rowIndex As Int32) As Double()
+    Private Function getRow(ByVal comeC(,) As Double, ByVal rowIndex As Int32) As Double()
         Dim myRow(comeC.GetLength(1) - 1) As Double
         Dim i As Int32
         For i = 0 To myRow.Length - 1
@@ -290,17 +290,17 @@ Public Class frmMain
     ''' Only leading zeros are counted: {0,0,3,0} gives 2.
     ''' </summary>
     Private Function getZeroCount(ByVal row() As Double) As Int32
-        Dim C As Int32
-        C = 0
+        Dim count As Int32
+        count = 0
         Dim i As Int32
         For i = 0 To row.Length - 1
             If row(i) = 0 Then
-                C = C + 1
+                count = count + 1
             Else
                 Exit For
             End If
         Next i
-        Return C
+        Return count
     End Function
 
     Private Sub btnCal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCal.Click
